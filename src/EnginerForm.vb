@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 Public Class EnginerForm
     Public ReadOnly EnvironmentName = "Novell Engine X"
     Dim DataNotFound As Boolean = False
-    Dim DetailsFile As String = "data/gui/details.nex"
+    Dim DetailsFile As String = Application.StartupPath & "/data/gui/details.nex"
     Dim Dir = Replace(Application.StartupPath, "\", "/")
     Dim StoryFile As String = Dir & "/data/story/script.nex"
     Dim EndDir As String = Dir & "/data/story/the_end"
@@ -128,13 +128,13 @@ Public Class EnginerForm
                 '\\ If code theme = wildblue
                 BackColor = Color.Black
                 StoryText.ForeColor = Color.White
-                StoryName.ForeColor = Color.FromArgb(242, 142, 142)
+                StoryName.ForeColor = Color.FromArgb(142, 142, 242)
                 StoryButton.BackColor = Color.Black
                 StoryButton.FlatAppearance.MouseDownBackColor = Color.Gray
                 StoryButton.FlatAppearance.MouseOverBackColor = Color.FromArgb(64, 64, 64)
                 StoryButton.ForeColor = Color.White
-                Graph1.BackColor = Color.FromArgb(50, 0, 0)
-                Graph2.BackColor = Color.FromArgb(50, 0, 0)
+                Graph1.BackColor = Color.FromArgb(0, 0, 50)
+                Graph2.BackColor = Color.FromArgb(0, 0, 50)
             ElseIf Regex.IsMatch(CodeTheme, "setTheme=Lite", RegexOptions.IgnoreCase) = False Then
                 '\\ If code theme <> (or) error
                 MsgBox("Theme error: '" & CodeTheme & "'", MsgBoxStyle.Critical, Text)
@@ -176,6 +176,7 @@ Public Class EnginerForm
                     ImagesStr += ".jpg"
                 End If
                 Dim ImageAdd As Image = Image.FromFile(ImagesDir + "/" + ImagesStr)
+                StoryImage.Image?.Dispose()
                 StoryImage.Image = ImageAdd
             End If
 
@@ -187,7 +188,7 @@ Public Class EnginerForm
             Try
                 ' Reading past the last script line lands here and shows the ending instead of a
                 ' scene. So does any other failure while loading a scene, such as a missing image.
-                Dim TheEndImagesAdd As Image = Image.FromFile("data/story/the_end/end.jpg")
+                Dim TheEndImagesAdd As Image = Image.FromFile(EndDir + "/end.jpg")
                 StoryImage.Image = TheEndImagesAdd
                 WriteAnimatedText(IO.File.ReadAllText(EndDir + "/end.nex"))
                 StoryName.Text = IO.File.ReadAllText(EndDir + "/end_name.nex")
@@ -213,7 +214,7 @@ Public Class EnginerForm
         Caret = Nothing
         StoryText.Text = Nothing
         TempC = LocalText
-        TextAnimation.Enabled = True
+        TextAnimation.Enabled = TempC <> ""
     End Sub
 
     Private Sub TextAnimation_Tick(sender As Object, e As EventArgs) Handles TextAnimation.Tick

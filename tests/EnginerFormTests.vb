@@ -111,10 +111,13 @@ Public Class EnginerFormTests
 
     <Fact>
     Public Sub End_AfterLastSceneShowsEndingAndDisablesNext()
+        ' Started from another working folder: every data file is still read beside the program.
+        Environment.CurrentDirectory = IO.Path.GetTempPath()
         Dim f = Open()
         For i = 1 To 3
             f.StoryButton.PerformClick() : Settle()
         Next
+        Environment.CurrentDirectory = Application.StartupPath
         Assert.Equal("Narrator", f.StoryName.Text)
         Assert.Equal("The End. Thank you for reading.", f.StoryText.Text)
         Assert.Equal(New Size(320, 200), f.StoryImage.Image.Size)
