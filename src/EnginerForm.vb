@@ -5,7 +5,7 @@ Public Class EnginerForm
     Public ReadOnly EnvironmentName = "Novell Engine X"
     Dim DataNotFound As Boolean = False
     Dim DetailsFile As String = Application.StartupPath & "/data/gui/details.nex"
-    Dim Dir = Replace(Application.StartupPath, "\", "/")
+    Dim Dir As String = Replace(Application.StartupPath, "\", "/")
     Dim StoryFile As String = Dir & "/data/story/script.nex"
     Dim EndDir As String = Dir & "/data/story/the_end"
     Dim ImagesDir As String = Dir & "/data/story/images"
@@ -16,7 +16,7 @@ Public Class EnginerForm
             get_Details()
 
             If IO.File.Exists(Dir & "/data/icon.ico") Then
-                Icon = New Icon(New String(Dir) + "/data/icon.ico")
+                Icon = New Icon(Dir & "/data/icon.ico")
             Else
                 ScriptErrMessage("Icon")
             End If
@@ -188,8 +188,7 @@ Public Class EnginerForm
             Try
                 ' Reading past the last script line lands here and shows the ending instead of a
                 ' scene. So does any other failure while loading a scene, such as a missing image.
-                Dim TheEndImagesAdd As Image = Image.FromFile(EndDir + "/end.jpg")
-                StoryImage.Image = TheEndImagesAdd
+                StoryImage.Image = Image.FromFile(EndDir + "/end.jpg")
                 WriteAnimatedText(IO.File.ReadAllText(EndDir + "/end.nex"))
                 StoryName.Text = IO.File.ReadAllText(EndDir + "/end_name.nex")
                 ' The ending disables the button and hides the 4-pixel strip beside it, the same
@@ -247,7 +246,7 @@ Public Class EnginerForm
 
         Try
             ' The second line of font.nex is the font family name.
-            Dim GetFont As String = New String(IO.File.ReadAllLines(Dir & "/data/gui/font.nex")(1))
+            Dim GetFont As String = IO.File.ReadAllLines(Dir & "/data/gui/font.nex")(1)
             ' Fonts scale with window width. At 690 pixels the factor is 690 / 575 / 1.2 = 1,
             ' giving 11.5 pt for the name and 9.7 pt for the text.
             Dim FontSize As Double = 11.5 * (Size.Width / 575 / 1.2)
