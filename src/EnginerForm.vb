@@ -149,11 +149,11 @@ Public Class EnginerForm
     Private Sub NativeParser() Handles StoryButton.Click
         Try
             StoryText.Text = Nothing
-            Dim pre() As String = IO.File.ReadAllLines(StoryFile)
+            Dim ScriptLines() As String = IO.File.ReadAllLines(StoryFile)
 
             '\\ Line available
             ParsName += 1 : ParsText += 2 : ParsImage += 3
-            Dim NameStr As String = pre(ParsName + Times)
+            Dim NameStr As String = ScriptLines(ParsName + Times)
 
             '\\ Load name
             NameStr = NameStr.Replace("|", "," & vbNewLine)
@@ -162,13 +162,13 @@ Public Class EnginerForm
             StoryName.Text = NameStr
 
             '\\ Load text
-            Dim TextStr As String = pre(ParsText + Times2)
+            Dim TextStr As String = ScriptLines(ParsText + Times2)
             ' {line} in the script marks a line break inside the dialogue.
             TextStr = TextStr.Replace("{line}", vbNewLine)
             WriteAnimatedText(TextStr)
 
             '\\ Load image
-            Dim ImagesStr As String = pre(ParsImage)
+            Dim ImagesStr As String = ScriptLines(ParsImage)
             ' $old-img keeps the previous scene's picture. A name without a dot is taken as a .jpg
             ' in the images folder.
             If ImagesStr <> "$old-img" Then
@@ -206,14 +206,14 @@ Public Class EnginerForm
     End Sub
 
     Dim Caret As Integer
-    Private TempC As String
+    Private AnimatedText As String
     Public Sub WriteAnimatedText(LocalText As String)
         ' Typing restarts from the first character, so a call during an animation replaces the
         ' text being typed.
         Caret = Nothing
         StoryText.Text = Nothing
-        TempC = LocalText
-        TextAnimation.Enabled = TempC <> ""
+        AnimatedText = LocalText
+        TextAnimation.Enabled = AnimatedText <> ""
     End Sub
 
     Private Sub TextAnimation_Tick(sender As Object, e As EventArgs) Handles TextAnimation.Tick
@@ -222,9 +222,9 @@ Public Class EnginerForm
             ' multiple of three, the last pass reads past the end, and the empty catch absorbs
             ' that after the timer is already off.
             For i = 1 To 3
-                StoryText.Text += TempC.Chars(Caret)
+                StoryText.Text += AnimatedText.Chars(Caret)
                 Caret += 1
-                If Caret = TempC.Length Then
+                If Caret = AnimatedText.Length Then
                     TextAnimation.Enabled = False
                 End If
             Next
@@ -246,14 +246,14 @@ Public Class EnginerForm
 
         Try
             ' The second line of font.nex is the font family name.
-            Dim GetFont As String = IO.File.ReadAllLines(Dir & "/data/gui/font.nex")(1)
+            Dim FontName As String = IO.File.ReadAllLines(Dir & "/data/gui/font.nex")(1)
             ' Fonts scale with window width. At 690 pixels the factor is 690 / 575 / 1.2 = 1,
             ' giving 11.5 pt for the name and 9.7 pt for the text.
             Dim FontSize As Double = 11.5 * (Size.Width / 575 / 1.2)
             Dim FontSizeSub As Double = 9.7! * (Size.Width / 575 / 1.2)
             ' Charset 204 is the GDI Cyrillic character set, the same as in the designer fonts.
-            StoryName.Font = New Font(GetFont, FontSize, FontStyle.Bold Or FontStyle.Italic, GraphicsUnit.Point, CType(204, Byte))
-            StoryText.Font = New Font(GetFont, FontSizeSub, FontStyle.Bold, GraphicsUnit.Point, CType(204, Byte))
+            StoryName.Font = New Font(FontName, FontSize, FontStyle.Bold Or FontStyle.Italic, GraphicsUnit.Point, CType(204, Byte))
+            StoryText.Font = New Font(FontName, FontSizeSub, FontStyle.Bold, GraphicsUnit.Point, CType(204, Byte))
         Catch ex As Exception
             If DataNotFound = False Then
                 ScriptErrMessage("Font")
